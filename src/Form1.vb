@@ -39,9 +39,8 @@ Public Class Form1
                         If MsgBox("An existing PPMobile SQB has been found it will be renamed to" & vbCrLf & "basestation-" & foldername & ".sqb", MsgBoxStyle.Question, "PPMobile Database") = MsgBoxResult.Ok Then
                             Try
                                 ' RenameFile takes a bare name, so the old copy stays in the same
-                                ' folder. Windows matches file names without regard to case, so
-                                ' this finds Basestation.sqb.
-                                My.Computer.FileSystem.RenameFile(strPPMDirectory & "\basestation.sqb", "basestation-" & foldername & ".sqb")
+                                ' folder. The name is the one that File.Exists found above.
+                                My.Computer.FileSystem.RenameFile(strPPMDirectory & "\Basestation.sqb", "basestation-" & foldername & ".sqb")
                             Catch ex As Exception
                                 MsgBox(ex.ToString, MsgBoxStyle.Critical, "Error")
                             End Try
