@@ -43,6 +43,7 @@ Public Class Form1
                                 My.Computer.FileSystem.RenameFile(strPPMDirectory & "\Basestation.sqb", "basestation-" & foldername & ".sqb")
                             Catch ex As Exception
                                 MsgBox(ex.ToString, MsgBoxStyle.Critical, "Error")
+                                Exit Sub
                             End Try
                         End If
 
@@ -87,10 +88,12 @@ Public Class Form1
                         cmd.Parameters.AddWithValue("@bsPath", Label1.Text)
 
                         cmd.ExecuteNonQuery()
-                        Sourceconnection.Close()
                     End Using
                 Catch exQuery As SQLiteException
                     MsgBox(exQuery.ToString, MsgBoxStyle.Critical, "PPMobile Create Error")
+                    Exit Sub
+                Finally
+                    Sourceconnection.Close()
                 End Try
 
                 If MsgBox("PlanePlotter Mobile Database created," & vbCrLf & "Do you want to open the folder containing your database.",

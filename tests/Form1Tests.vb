@@ -94,6 +94,7 @@ Public Class Form1Tests
     Public Sub CreateWithoutSourceShowsErrorAndStaysUp()
         Dim titles = ClickThrough(AddressOf form.Button2.PerformClick)
         Assert.Contains("PPMobile Create Error", titles)
+        Assert.DoesNotContain("PlanePlotter Mobile Database", titles)
         Assert.True(form.Visible)
     End Sub
 
