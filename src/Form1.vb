@@ -16,11 +16,11 @@ Public Class Form1
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim strPPMDirectory As String = Application.StartupPath & "\PPMobile Database"
         Dim strPPMcnString As String = "Data Source=" & strPPMDirectory & "\Basestation.sqb;Version=3;"
-        Dim Sourceconnection As New SQLiteConnection
+        Dim PPMconnection As New SQLiteConnection
         Dim command As New SQLiteCommand
         ' Gives text in yyyy-MM-dd HH:mm:ss form, which SQLite date functions read.
         Dim dtmTimeStamp As String = Date.Now.ToString("yyyy-MM-dd") & " " & Date.Now.ToString("HH:mm:ss")
-        Dim foldername As String
+        Dim strRenameTimeStamp As String
 
         If MsgBox("Create a SQB database for use with PlanePlotter Mobile", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "PPM Database") = MsgBoxResult.Yes Then
             ' Build save location Folder
@@ -33,14 +33,14 @@ Public Class Form1
                 Else
                     If File.Exists(strPPMDirectory & "\Basestation.sqb") Then
                         ' HHmmss leaves out colons, which Windows file names cannot hold.
-                        foldername = Date.Now.ToString("yyyy-MM-dd") & " " & Date.Now.ToString("HHmmss")
+                        strRenameTimeStamp = Date.Now.ToString("yyyy-MM-dd") & " " & Date.Now.ToString("HHmmss")
                         ' With only MsgBoxStyle.Question the box shows a single OK button, so the
                         ' rename always goes ahead.
-                        If MsgBox("An existing PPMobile SQB has been found it will be renamed to" & vbCrLf & "basestation-" & foldername & ".sqb", MsgBoxStyle.Question, "PPMobile Database") = MsgBoxResult.Ok Then
+                        If MsgBox("An existing PPMobile SQB has been found it will be renamed to" & vbCrLf & "basestation-" & strRenameTimeStamp & ".sqb", MsgBoxStyle.Question, "PPMobile Database") = MsgBoxResult.Ok Then
                             Try
                                 ' RenameFile takes a bare name, so the old copy stays in the same
                                 ' folder. The name is the one that File.Exists found above.
-                                My.Computer.FileSystem.RenameFile(strPPMDirectory & "\Basestation.sqb", "basestation-" & foldername & ".sqb")
+                                My.Computer.FileSystem.RenameFile(strPPMDirectory & "\Basestation.sqb", "basestation-" & strRenameTimeStamp & ".sqb")
                             Catch ex As Exception
                                 MsgBox(ex.ToString, MsgBoxStyle.Critical, "Error")
                                 Exit Sub
@@ -55,10 +55,10 @@ Public Class Form1
                     ' Create database
                     Using cmd As New SQLiteCommand()
                         ' Opening a path that does not exist creates an empty database file there.
-                        Sourceconnection.ConnectionString = strPPMcnString
-                        Sourceconnection.Open()
+                        PPMconnection.ConnectionString = strPPMcnString
+                        PPMconnection.Open()
 
-                        cmd.Connection = Sourceconnection
+                        cmd.Connection = PPMconnection
 
                         ' The statements run in order in one call: the tables, the history row,
                         ' then ATTACH before the copy and DETACH after it. The SELECT list must
@@ -93,7 +93,7 @@ Public Class Form1
                     MsgBox(exQuery.ToString, MsgBoxStyle.Critical, "PPMobile Create Error")
                     Exit Sub
                 Finally
-                    Sourceconnection.Close()
+                    PPMconnection.Close()
                 End Try
 
                 If MsgBox("PlanePlotter Mobile Database created," & vbCrLf & "Do you want to open the folder containing your database.",
@@ -131,14 +131,14 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim year1 As String = "2018"
-        Dim year2 As String = Date.Now.Year.ToString
+        Dim startYear As String = "2018"
+        Dim currentYear As String = Date.Now.Year.ToString
         ' The start and current years are compared as text, and when they match only one year is
         ' shown.
-        If year1 = year2 Then
-            Label2.Text = Chr(169).ToString & " Alex Sample " & year1
+        If startYear = currentYear Then
+            Label2.Text = Chr(169).ToString & " Alex Sample " & startYear
         Else
-            Label2.Text = Chr(169).ToString & " Alex Sample " & year1 & "-" & year2
+            Label2.Text = Chr(169).ToString & " Alex Sample " & startYear & "-" & currentYear
         End If
     End Sub
 
