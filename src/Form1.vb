@@ -8,7 +8,7 @@ Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If BSSQBLocation.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             ' Label1 holds the chosen source path, and the create step reads it from here.
-            Label1.Text = (BSSQBLocation.FileName)
+            Label1.Text = BSSQBLocation.FileName
         End If
 
     End Sub
@@ -17,7 +17,6 @@ Public Class Form1
         Dim strPPMDirectory As String = Application.StartupPath & "\PPMobile Database"
         Dim strPPMcnString As String = "Data Source=" & strPPMDirectory & "\Basestation.sqb;Version=3;"
         Dim PPMconnection As New SQLiteConnection
-        Dim command As New SQLiteCommand
         ' Gives text in yyyy-MM-dd HH:mm:ss form, which SQLite date functions read.
         Dim dtmTimeStamp As String = Date.Now.ToString("yyyy-MM-dd") & " " & Date.Now.ToString("HH:mm:ss")
         Dim strRenameTimeStamp As String
@@ -126,7 +125,7 @@ Public Class Form1
             End Using
 
         Catch exC As SQLiteException
-            MsgBox(exC.Message.ToString)
+            MsgBox(exC.Message)
         End Try
     End Sub
 
@@ -136,9 +135,9 @@ Public Class Form1
         ' The start and current years are compared as text, and when they match only one year is
         ' shown.
         If startYear = currentYear Then
-            Label2.Text = Chr(169).ToString & " Alex Sample " & startYear
+            Label2.Text = Chr(169) & " Alex Sample " & startYear
         Else
-            Label2.Text = Chr(169).ToString & " Alex Sample " & startYear & "-" & currentYear
+            Label2.Text = Chr(169) & " Alex Sample " & startYear & "-" & currentYear
         End If
     End Sub
 
